@@ -314,7 +314,7 @@ Public Class InstallerForm
     End Sub
 
     Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
-        MsgBox(StringTable.CachedString189() & B.AppInfo.Info.Version.Major & StringTable.CachedString190() & SetupHelper.SelectedProgram, 64)
+        MsgBox(StringTable.CachedString189() & My.Application.Info.Version.Major & StringTable.CachedString190() & SetupHelper.SelectedProgram, 64)
     End Sub
 
 End Class

@@ -76,7 +76,7 @@ Public Class UpdateForm
 	Private Sub logoPictureBox_Click(sender As Object, e As EventArgs) Handles logoPictureBox.Click
 		MsgBox(
 			Localization.StringTable.CachedString189() &
-			Global.Installer.B.AppInfo.Info.Version.Major & Localization.StringTable.CachedString190() &
+			My.Application.Info.Version.Major & Localization.StringTable.CachedString190() &
 			SetupHelper.VersionText, MsgBoxStyle.Information
 		)
 	End Sub
