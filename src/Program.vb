@@ -1,4 +1,4 @@
-' The start: the command line chooses the part, as ../shared/DESIGN.md's table says.
+' The start: the command line chooses the part (README, Start).
 Module Program
     Sub Main()
         SetupHelper.UpdateContext.Arguments = Environment.GetCommandLineArgs()
