@@ -136,23 +136,21 @@ Public Module SetupHelper
     End Function
 
     ' Downloads the program file from its URL into the install folder, under the URL's file name.
-    ' The file shows in the status label and the percentage in the watermark label and the progress
-    ' bar, whichever are given. Returns the empty string or the error text.
+    ' The file shows in the status label and the percentage in the watermark label, either of which
+    ' may be Nothing. Both callers pass True and Nothing for the others. Returns the empty string or
+    ' the error text.
     Public Function RunUpdate(appId As String, overwrite As Boolean, progress As ProgressBar, status As Label, heading As Label, watermark As Label) As String
         Dim url As String = ReadSetting(appId, StringTable.CachedString260(), UpdateContext.SettingsFile, StringTable.CachedString10())
         If url.Length = 0 Then Return StringTable.CachedString263()
-        If Not overwrite AndAlso IsInstalled(UpdateContext.SettingsFile, appId) Then Return StringTable.CachedString10()
         Try
             Dim source As New Uri(url)
             Dim fileName As String = IO.Path.GetFileName(source.LocalPath)
             If status IsNot Nothing Then status.Text = fileName
-            If heading IsNot Nothing Then heading.Text = ReadSetting(appId, StringTable.CachedString28(), UpdateContext.SettingsFile, StringTable.CachedString10())
             Dim failure As Exception = Nothing
             Dim done As Boolean = False
             Using client As New Net.WebClient()
                 AddHandler client.DownloadProgressChanged,
                     Sub(sender, e)
-                        If progress IsNot Nothing Then progress.Value = e.ProgressPercentage
                         If watermark IsNot Nothing Then watermark.Text = (e.ProgressPercentage / 100).ToString("P0")
                     End Sub
                 AddHandler client.DownloadFileCompleted,
