@@ -48,7 +48,7 @@ Public Class InstallForm
 		Dim installed As Boolean = SetupHelper.IsInstalled(SetupHelper.UpdateContext.SettingsFile, appId)
 		Message = Localization.StringTable.CachedString10()
 		If installed Then
-			If SetupHelper.Interactive = False Then MsgBox(Localization.StringTable.CachedString235() & productName & Localization.StringTable.CachedString236(), MsgBoxStyle.Information, productName)
+			If SetupHelper.Interactive Then MsgBox(Localization.StringTable.CachedString235() & productName & Localization.StringTable.CachedString236(), MsgBoxStyle.Information, productName)
 			If SetupHelper.Interactive = False Then Message = SetupHelper.RunProgram(SetupHelper.UpdateContext.InstallFolder & Localization.StringTable.CachedString47() & SetupHelper.ExecutableName, Localization.StringTable.CachedString237() & appId, True, False)
 			If SetupHelper.Interactive Then Message = SetupHelper.RunProgram(SetupHelper.UpdateContext.InstallFolder & Localization.StringTable.CachedString47() & SetupHelper.ExecutableName, Localization.StringTable.CachedString238() & appId, True, False)
 		Else

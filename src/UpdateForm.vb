@@ -26,8 +26,7 @@ Public Class UpdateForm
 		' Without interaction, the update runs here and the process ends before Shown, so the
 		' window never appears.
 		If SetupHelper.Interactive = False Then
-			Call SetupHelper.RunUpdate(appId, True, Nothing, Nothing, Nothing, Nothing)
-			Call OpenFinishedPage()
+			If SetupHelper.RunUpdate(appId, True, Nothing, Nothing, Nothing, Nothing).Length = 0 Then Call OpenFinishedPage()
 			Call SetupHelper.ResetState(False)
 			End
 		End If

@@ -56,14 +56,19 @@ Public Class InstallChainTests
         Assert.True(File.Exists(Path.Combine(folder, SetupHelper.ExecutableName)))
         WaitFor(Function() File.Exists(Path.Combine(folder, "alpha.txt")) AndAlso File.ReadAllText(Path.Combine(folder, "alpha.txt")).Length > 0)
         Assert.Equal("program file", File.ReadAllText(Path.Combine(folder, "alpha.txt")))
+        ' Once the program is installed, the silent install ends on its own, with no message box.
+        Using again As Process = Process.Start("mono", """" & Path.Combine(folder, "Installer.exe") & """ " & StringTable.CachedString258 & "alpha")
+            Assert.True(again.WaitForExit(60000))
+        End Using
     End Sub
 
     <Fact>
     Public Sub UpdateWindowShowsTheErrorWhenNoUrlIsSetOrTheServerIsNotThere()
         SetupHelper.UpdateContext.InstallFolder = NewFolder()
         SetupHelper.UpdateContext.SettingsFile = Path.Combine(SetupHelper.UpdateContext.InstallFolder, StringTable.CachedString257)
-        File.WriteAllText(SetupHelper.UpdateContext.SettingsFile, String.Join(vbLf, {"[nourl]", StringTable.CachedString28 & "=No URL",
-            "[down]", StringTable.CachedString28 & "=Down", StringTable.CachedString260 & "=http://127.0.0.1:1/down.txt"}))
+        Dim settings As String = String.Join(vbLf, {"[nourl]", StringTable.CachedString28 & "=No URL",
+            "[down]", StringTable.CachedString28 & "=Down", StringTable.CachedString260 & "=http://127.0.0.1:1/down.txt"})
+        File.WriteAllText(SetupHelper.UpdateContext.SettingsFile, settings)
         SetupHelper.Interactive = True
         For Each appId As String In {"nourl", "down"}
             SetupHelper.UpdateContext.Arguments = {"Installer.exe", StringTable.CachedString238.Trim(), appId}
@@ -79,6 +84,17 @@ Public Class InstallChainTests
                 End If
             End Using
         Next
+        ' Without interaction, a failed update opens no finished page; the page here is a script that leaves a mark.
+        Dim folder As String = NewFolder()
+        Dim page As String = Path.Combine(folder, "page")
+        Dim script As String = page & StringTable.CachedString232 & "nourl" & StringTable.CachedString213 & Globalization.CultureInfo.CurrentCulture.ToString
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "touch """ & page & """" & vbLf)
+        Process.Start("chmod", "+x """ & script & """").WaitForExit()
+        Using update As Process = StartInstaller(folder, "[" & StringTable.CachedString77 & "]" & vbLf & StringTable.CachedString252 & "=" & page & vbLf & settings, StringTable.CachedString237 & "nourl")
+            Assert.True(update.WaitForExit(60000))
+        End Using
+        Threading.Thread.Sleep(2000)
+        Assert.False(File.Exists(page))
     End Sub
 
     <Fact>
