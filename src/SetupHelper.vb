@@ -137,8 +137,8 @@ Public Module SetupHelper
 
     ' Downloads the program file from its URL into the install folder, under the URL's file name.
     ' The file shows in the status label and the percentage in the watermark label, either of which
-    ' may be Nothing. Both callers pass True and Nothing for the others. Returns the empty string or
-    ' the error text.
+    ' may be Nothing. Both callers pass True, and Nothing for the progress bar and the heading, so
+    ' those three are not read. Returns the empty string or the error text.
     Public Function RunUpdate(appId As String, overwrite As Boolean, progress As ProgressBar, status As Label, heading As Label, watermark As Label) As String
         Dim url As String = ReadSetting(appId, StringTable.CachedString260(), UpdateContext.SettingsFile, StringTable.CachedString10())
         If url.Length = 0 Then Return StringTable.CachedString263()
