@@ -160,7 +160,7 @@ Public Class InstallerForm
 
         ' With no visible program there is nothing to install, so the process ends here via End.
         If counterOfSystems = 0 Then
-            MsgBox(StringTable.CachedString179(), 48)
+            MsgBox(StringTable.CachedString179(), MsgBoxStyle.Exclamation)
             End
         End If
 
@@ -171,7 +171,7 @@ Public Class InstallerForm
 
         ' This repeats the terms check even though Button1 is disabled while the box is unchecked.
         If CheckBox1.Checked = False
-            MsgBox(StringTable.CachedString180(), 64)
+            MsgBox(StringTable.CachedString180(), MsgBoxStyle.Information)
 
         Else
             SetupHelper.HidePanels({Panel1, Panel2, Panel3})
@@ -184,7 +184,7 @@ Public Class InstallerForm
         Try
             Process.Start(Me.LinkLabel2.Tag)
         Catch ex As Exception
-            MsgBox(ex.Message, 16)
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -201,7 +201,7 @@ Public Class InstallerForm
         Try
             Process.Start(Me.LinkLabel1.Tag)
         Catch ex As Exception
-            MsgBox(ex.Message, 16)
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -222,9 +222,8 @@ Public Class InstallerForm
                 Dim title As String = SetupHelper.Config(sn, StringTable.CachedString28(), SetupHelper.UpdateContext.ConfigFile, StringTable.CachedString10())
                 Dim message As String = SetupHelper.Config(sn, StringTable.CachedString182(), SetupHelper.UpdateContext.ConfigFile, StringTable.CachedString10())
                 If message.Length > 0 Then
-                    ' 52 is Yes/No with an exclamation icon. Answering No for any program cancels
-                    ' the whole step and stays on this page.
-                    If MsgBox(message, 52, title) = MsgBoxResult.No Then
+                    ' Answering No for any program cancels the whole step and stays on this page.
+                    If MsgBox(message, MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation, title) = MsgBoxResult.No Then
                         Exit Sub
                     End If
                 End If
@@ -233,7 +232,7 @@ Public Class InstallerForm
         Next
 
         If counter = 0 Then
-            MsgBox(StringTable.CachedString183(), 64)
+            MsgBox(StringTable.CachedString183(), MsgBoxStyle.Information)
         Else
             SetupHelper.HidePanels({Panel1, Panel2, Panel3})
             SetupHelper.ShowPanel(Me, Panel3)
@@ -272,7 +271,7 @@ Public Class InstallerForm
                 End If
             Next
         Catch ex As Exception
-            MsgBox(StringTable.CachedString184() & ex.Message, 48)
+            MsgBox(StringTable.CachedString184() & ex.Message, MsgBoxStyle.Exclamation)
             End
         End Try
 
@@ -286,7 +285,7 @@ Public Class InstallerForm
                 File.Copy(Application.ExecutablePath, SetupHelper.UpdateContext.InstallFolder & StringTable.CachedString47() & SetupHelper.SetupFileName)
             End If
         Catch ex As Exception
-            MsgBox(ex.Message, 16)
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
             End
         End Try
 
@@ -305,16 +304,16 @@ Public Class InstallerForm
 
             ' A non-empty result is shown as an error. Either way the process ends below.
             If result.Length > 0 Then
-                MsgBox(StringTable.CachedString187() & result, 16)
+                MsgBox(StringTable.CachedString187() & result, MsgBoxStyle.Critical)
             End If
         Else
-            MsgBox(StringTable.CachedString188(), 48)
+            MsgBox(StringTable.CachedString188(), MsgBoxStyle.Exclamation)
         End If
         End
     End Sub
 
     Private Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
-        MsgBox(StringTable.CachedString189() & My.Application.Info.Version.Major & StringTable.CachedString190() & SetupHelper.SelectedProgram, 64)
+        MsgBox(StringTable.CachedString189() & My.Application.Info.Version.Major & StringTable.CachedString190() & SetupHelper.SelectedProgram, MsgBoxStyle.Information)
     End Sub
 
 End Class
