@@ -3,7 +3,7 @@ Public Class PrerequisiteForm
 
         ' Exactly three arguments are required, and the app id is the third. End stops the process
         ' at once, so the form is never shown.
-        If (CType(SetupHelper.UpdateContext.Arguments, Array).Length <> 3) Then
+        If (SetupHelper.UpdateContext.Arguments.Length <> 3) Then
             MsgBox(Localization.StringTable.CachedString221(), MsgBoxStyle.Exclamation)
             End
         End If

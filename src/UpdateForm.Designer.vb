@@ -49,7 +49,7 @@ Partial Class UpdateForm
 		'logoPictureBox
 		'
 		Me.logoPictureBox.Cursor = System.Windows.Forms.Cursors.Hand
-		Me.logoPictureBox.Image = CType(Global.Installer.Resources2.GetLogoBitmap(), System.Drawing.Image)
+		Me.logoPictureBox.Image = Global.Installer.Resources2.GetLogoBitmap()
 		Me.logoPictureBox.Location = New System.Drawing.Point(376, 40)
 		Me.logoPictureBox.Name = Localization.StringTable.CachedString159()
 		Me.logoPictureBox.Size = New System.Drawing.Size(80, 80)

@@ -4,7 +4,7 @@ Public Class UpdateForm
 
 	Private Sub UpdateForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-		If (CType(SetupHelper.UpdateContext.Arguments, Array).Length <> 3) Then
+		If (SetupHelper.UpdateContext.Arguments.Length <> 3) Then
 			If SetupHelper.Interactive Then MsgBox(Localization.StringTable.CachedString221(), MsgBoxStyle.Exclamation)
 			End
 		End If
@@ -44,9 +44,7 @@ Public Class UpdateForm
 		' size.
 		Call SetupHelper.FitFormToPanel(Me, mainPanel)
 
-		Dim panels(0) As Panel
-		panels(0) = mainPanel
-		Call SetupHelper.StylePanels(panels)
+		Call SetupHelper.StylePanels({mainPanel})
 
 		Call SetupHelper.CenterPanel(Me, mainPanel)
 	End Sub
