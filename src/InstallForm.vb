@@ -14,11 +14,7 @@ Public Class InstallForm
 
 		Dim appId As String = SetupHelper.UpdateContext.Arguments(2)
 
-		If SetupHelper.Interactive Then
-			Call SetupHelper.Initialize(True)
-		Else
-			Call SetupHelper.Initialize(False)
-		End If
+		Call SetupHelper.Initialize(SetupHelper.Interactive)
 
 		Dim productName As String = SetupHelper.ReadSetting(appId, Localization.StringTable.CachedString28(), SetupHelper.UpdateContext.SettingsFile, Localization.StringTable.CachedString10())
 
