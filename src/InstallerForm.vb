@@ -189,11 +189,7 @@ Public Class InstallerForm
     End Sub
 
     Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
-        If CheckBox1.Checked Then
-            Button1.Enabled = True
-        Else
-            Button1.Enabled = False
-        End If
+        Button1.Enabled = CheckBox1.Checked
     End Sub
 
 
@@ -291,16 +287,7 @@ Public Class InstallerForm
 
 
         If SetupHelper.FileExists(SetupHelper.UpdateContext.InstallFolder & StringTable.CachedString47() & SetupHelper.SetupFileName) Then
-            Dim result As String = StringTable.CachedString10()
-            If wantToRunAfter Then
-
-                ' Both calls pass the same argument string and differ only in the third parameter.
-                result = SetupHelper.StartSetup(SetupHelper.UpdateContext.InstallFolder & StringTable.CachedString47() & SetupHelper.SetupFileName, StringTable.CachedString185() & String.Join(StringTable.CachedString186(), installChoosenPrograms), True, False)
-
-            Else
-
-                result = SetupHelper.StartSetup(SetupHelper.UpdateContext.InstallFolder & StringTable.CachedString47() & SetupHelper.SetupFileName, StringTable.CachedString185() & String.Join(StringTable.CachedString186(), installChoosenPrograms), False, False)
-            End If
+            Dim result As String = SetupHelper.StartSetup(SetupHelper.UpdateContext.InstallFolder & StringTable.CachedString47() & SetupHelper.SetupFileName, StringTable.CachedString185() & String.Join(StringTable.CachedString186(), installChoosenPrograms), wantToRunAfter, False)
 
             ' A non-empty result is shown as an error. Either way the process ends below.
             If result.Length > 0 Then
